@@ -1,0 +1,53 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.btnTTS = New System.Windows.Forms.Button
+        Me.SuspendLayout()
+        '
+        'btnTTS
+        '
+        Me.btnTTS.Location = New System.Drawing.Point(12, 12)
+        Me.btnTTS.Name = "btnTTS"
+        Me.btnTTS.Size = New System.Drawing.Size(160, 23)
+        Me.btnTTS.TabIndex = 0
+        Me.btnTTS.Text = "Text To Speech (TTS)"
+        Me.btnTTS.UseVisualStyleBackColor = True
+        '
+        'frmMain
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(184, 47)
+        Me.Controls.Add(Me.btnTTS)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.Name = "frmMain"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "JalvaRel"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents btnTTS As System.Windows.Forms.Button
+
+End Class
