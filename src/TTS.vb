@@ -5,7 +5,7 @@ Public Class TTS
     Public WithEvents vox As SpVoice = New SpVoiceClass
     Public RateOfSpeech As Integer = 3
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub TTS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Load Microsoft TTS Voice Options into Combobox
         Dim i As ISpeechObjectToken
         For Each i In vox.GetVoices("", "")
