@@ -38,7 +38,7 @@ Public Class TTS
                     txtReadFile.LoadFile(OpenFileDialog1.FileName, RichTextBoxStreamType.RichText)
                 Case Else
                     fs = New StreamReader(OpenFileDialog1.FileName)
-                    txtReadFile.Text = fs.ReadToEnd.ToString
+                    txtReadFile.Text = fs.ReadToEnd
                     fs.Close()
             End Select
         End If
@@ -50,7 +50,7 @@ Public Class TTS
     Private Sub btnReadFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadFile.Click
         vox.Rate = RateOfSpeech
         ' Async returns at once, so the form stays responsive while text is read.
-        vox.Speak(txtReadFile.Text.ToString, SpeechVoiceSpeakFlags.SVSFlagsAsync)
+        vox.Speak(txtReadFile.Text, SpeechVoiceSpeakFlags.SVSFlagsAsync)
         btnStop.Enabled = True
         btnPaste.Enabled = False
         btnOpenFile.Enabled = False
