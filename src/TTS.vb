@@ -14,9 +14,6 @@ Public Class TTS
         ' Setting index 0 raises SelectedIndexChanged, which assigns the first voice; with no
         ' voices installed this index does not exist and throws.
         Me.cboVoxOptions.SelectedIndex = 0
-
-        'Get current Windows User
-        Dim me_name As String = Environment.UserName.ToString
     End Sub
 
     Private Sub tbarRateOfSpeech_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbarRateOfSpeech.Scroll
