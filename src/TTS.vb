@@ -26,11 +26,8 @@ Public Class TTS
         Dim fs As StreamReader
 
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim r1 As String = Path.GetExtension(OpenFileDialog1.FileName)
             ' Upper-casing lets ".rtf" in any case load as rich text.
-            r1 = r1.ToUpper
-
-            Select Case r1
+            Select Case Path.GetExtension(OpenFileDialog1.FileName).ToUpper
                 Case ".RTF"
                     txtReadFile.LoadFile(OpenFileDialog1.FileName, RichTextBoxStreamType.RichText)
                 Case Else
