@@ -7,9 +7,9 @@ Public Class TTS
 
     Private Sub TTS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Load Microsoft TTS Voice Options into Combobox
-        Dim i As ISpeechObjectToken
-        For Each i In vox.GetVoices("", "")
-            Me.cboVoxOptions.Items.Add(i.GetDescription)
+        Dim token As ISpeechObjectToken
+        For Each token In vox.GetVoices("", "")
+            Me.cboVoxOptions.Items.Add(token.GetDescription)
         Next
         ' Setting index 0 raises SelectedIndexChanged, which assigns the first voice; with no
         ' voices installed this index does not exist and throws.
